@@ -416,6 +416,9 @@ Public Class frm_NetworkDrives
                                     txtDrive.Text, txtAddress.Text, conPersistent.Checked.ToString, _
                                     conPromptForCred.Checked.ToString, conForce.Checked.ToString, conSaveCred.Checked.ToString)
                 dtgRecords.Rows(dtgRecords.Rows.Count - 1).Selected = True
+                ' Under Mono, adding the first row selects it before its cells are filled, which
+                ' clears the boxes; read the new row back into them.
+                GetExistingDataFromGrid()
                 SelectedRecordID = txtID.Text
             Else
                 '... Update entry
@@ -778,6 +781,11 @@ Public Class frm_NetworkDrives
     End Sub
 
     Private Sub dtgRecords_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dtgRecords.SelectionChanged
+        ' Mono keeps earlier rows selected when a row is selected in code, although MultiSelect is
+        ' off; keep only the newest, which it lists first.
+        For Each row As DataGridViewRow In dtgRecords.SelectedRows.Cast(Of DataGridViewRow)().Skip(1).ToList()
+            row.Selected = False
+        Next
         GetExistingDataFromGrid()
     End Sub
 
