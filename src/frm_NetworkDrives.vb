@@ -555,6 +555,8 @@ Public Class frm_NetworkDrives
                     ' Select first record 
                     dtgRecords.Rows(cNodeList.Count - 1).Selected = True
                     dtgRecords.Rows(0).Selected = True
+                    ' With a single row neither line changes the selection, so fill the boxes here.
+                    GetExistingDataFromGrid()
                 Else
                     AddNewMappingRecord()
                 End If

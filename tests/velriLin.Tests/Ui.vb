@@ -9,6 +9,11 @@ Module Ui
     Public ReadOnly IniFile As String = Path.Combine(Home, "NetworkDrives.ini")
     Public Const DefaultIni As String = "[General]" & vbLf & "UseGenericPassword=False" & vbLf & "GenericPassword=" & vbLf & "AutosizeColumns=False" & vbLf
 
+    Private Guard As Timer
+    Private Answer As DialogResult
+    Private OnDialog As Action(Of Form)
+    Private ReadOnly Seen As New List(Of String)
+
     ''' <summary>
     ''' Stores, as the program does, one record a drive letter, IDs 1, 2, ... with password "pw" & ID.
     ''' </summary>
@@ -24,24 +29,33 @@ Module Ui
     End Sub
 
     ''' <summary>
-    ''' Starts the main form on the given list (Nothing: no file) and default settings, as the program does.
+    ''' Starts the main form on the given list (Nothing: no file) and default settings, as the
+    ''' program does, with no connection; dialogs that open are answered from then on.
     ''' </summary>
     Public Function StartForm(ParamArray drives As String()) As velriLin.frm_NetworkDrives
         File.WriteAllText(IniFile, DefaultIni)
         File.Delete(XmlFile)
         If drives IsNot Nothing Then WriteRecords(drives)
         File.Delete(velriLin.mpr.ConnectionFile)
+        Seen.Clear()
+        Answer = DialogResult.OK
+        Guard = New Timer With {.Interval = 100}
+        AddHandler Guard.Tick, Sub() AnswerDialogs()
+        Guard.Start()
         Dim frm As New velriLin.frm_NetworkDrives()
         frm.Show()
         Return frm
     End Function
 
     ''' <summary>
-    ''' Disposes the form without closing it, since every close ends the process.
+    ''' Disposes the form without closing it, since every close ends the process; no dialog may
+    ''' have come up outside Answering.
     ''' </summary>
     Public Sub Done(frm As Form)
         frm.Hide()
         frm.Dispose()
+        Guard.Dispose()
+        Assert.Empty(Seen)
     End Sub
 
     Public Function Find(Of T As Control)(frm As Form, name As String) As T
@@ -83,31 +97,40 @@ Module Ui
     End Sub
 
     ''' <summary>
-    ''' Runs action and answers each dialog it opens: a message box with answer (its text is
-    ''' returned), any other dialog through onDialog, or with Cancel.
+    ''' Answers each open dialog: a message box with Answer, any other dialog through OnDialog, or
+    ''' with Cancel; it notes the texts of those it closes.
+    ''' </summary>
+    Private Sub AnswerDialogs()
+        For Each dialog In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal AndAlso f.Visible AndAlso Not TypeOf f Is velriLin.frm_SplashScreen).ToList()
+            Dim text = dialog.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+            If text IsNot Nothing Then
+                Seen.Add(CStr(text.GetValue(dialog)))
+                dialog.DialogResult = Answer
+            ElseIf OnDialog IsNot Nothing Then
+                OnDialog(dialog)
+            Else
+                Seen.Add(dialog.Text)
+                dialog.DialogResult = DialogResult.Cancel
+            End If
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Runs action, answering its message boxes with answer and other dialogs through onDialog;
+    ''' returns the texts of the dialogs closed.
     ''' </summary>
     Public Function Answering(answer As DialogResult, action As Action, Optional onDialog As Action(Of Form) = Nothing) As List(Of String)
-        Dim seen As New List(Of String)
-        Dim tmr As New Timer With {.Interval = 100}
-        AddHandler tmr.Tick, Sub()
-                                 For Each dialog In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal AndAlso f.Visible AndAlso Not TypeOf f Is velriLin.frm_SplashScreen).ToList()
-                                     Dim text = dialog.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
-                                     If text IsNot Nothing Then
-                                         seen.Add(CStr(text.GetValue(dialog)))
-                                         dialog.DialogResult = answer
-                                     ElseIf onDialog IsNot Nothing Then
-                                         onDialog(dialog)
-                                     Else
-                                         dialog.DialogResult = DialogResult.Cancel
-                                     End If
-                                 Next
-                             End Sub
-        tmr.Start()
+        Ui.Answer = answer
+        Ui.OnDialog = onDialog
+        Seen.Clear()
         Try
             action()
         Finally
-            tmr.Dispose()
+            Ui.Answer = DialogResult.OK
+            Ui.OnDialog = Nothing
         End Try
-        Return seen
+        Dim texts = Seen.ToList()
+        Seen.Clear()
+        Return texts
     End Function
 End Module
