@@ -92,6 +92,18 @@ Module Ui
         Return item
     End Function
 
+    Public Function AllControls(parent As Control) As List(Of Control)
+        Dim all = parent.Controls.Cast(Of Control).ToList()
+        Return all.Concat(all.SelectMany(Function(c) AllControls(c))).ToList()
+    End Function
+
+    ''' <summary>
+    ''' Clicks the dialog's button of that caption.
+    ''' </summary>
+    Public Sub Press(dialog As Form, caption As String)
+        AllControls(dialog).OfType(Of Button).First(Function(b) b.Text = caption).PerformClick()
+    End Sub
+
     Public Sub Raise(control As Control, method As String, e As EventArgs)
         GetType(Control).GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(control, {e})
     End Sub
@@ -123,9 +135,15 @@ Module Ui
         Ui.Answer = answer
         Ui.OnDialog = onDialog
         Seen.Clear()
+        Dim tmr As New Timer With {.Interval = 100}
+        AddHandler tmr.Tick, Sub() AnswerDialogs()
+        Guard?.Stop()
+        tmr.Start()
         Try
             action()
         Finally
+            tmr.Dispose()
+            Guard?.Start()
             Ui.Answer = DialogResult.OK
             Ui.OnDialog = Nothing
         End Try
