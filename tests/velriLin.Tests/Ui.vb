@@ -33,7 +33,11 @@ Module Ui
     ''' program does, with no connection; dialogs that open are answered from then on.
     ''' </summary>
     Public Function StartForm(ParamArray drives As String()) As velriLin.frm_NetworkDrives
-        File.WriteAllText(IniFile, DefaultIni)
+        Return StartFormWith(DefaultIni, drives)
+    End Function
+
+    Public Function StartFormWith(settings As String, ParamArray drives As String()) As velriLin.frm_NetworkDrives
+        File.WriteAllText(IniFile, settings)
         File.Delete(XmlFile)
         If drives IsNot Nothing Then WriteRecords(drives)
         File.Delete(velriLin.mpr.ConnectionFile)
