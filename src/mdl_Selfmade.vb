@@ -81,6 +81,6 @@ Module mdl_Selfmade
     ''' The program's folder.
     ''' </summary>
     Public Function AppPath() As String
-        Return My.Application.Info.DirectoryPath
+        Return GetStartupPath()
     End Function
 End Module
