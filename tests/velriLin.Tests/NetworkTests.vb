@@ -110,7 +110,7 @@ Public Class NetworkTests
         Dim folder = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "velriLin.browser")).FullName
         Dim opened = Path.Combine(folder, "opened.txt")
         File.Delete(opened)
-        File.WriteAllText(Path.Combine(folder, "IExplore.exe"), "#!/bin/sh" & vbLf & "echo ""$1"" > " & opened & vbLf)
+        File.WriteAllText(Path.Combine(folder, "IExplore.exe"), "#!/bin/sh" & vbLf & "echo ""$1"" > " & opened & ".part && mv " & opened & ".part " & opened & vbLf)
         Process.Start("chmod", "+x " & Path.Combine(folder, "IExplore.exe")).WaitForExit()
         Dim searchPath = Environment.GetEnvironmentVariable("PATH")
         Environment.SetEnvironmentVariable("PATH", folder & ":" & searchPath)
