@@ -111,16 +111,16 @@ Public Class cls_SelfmadeClass
             OpenFolder = AppPath()
         End If
 
-        strFilter = ("Bilddateien (*.JPEG, *.GIF, *.PNG, *.TIFF, *.BMP, *.WMF)|*.JPEG; *.GIF; *.PNG; *.TIFF; *.BMP; *.WMF" &
+        strFilter = ("Bilddateien (*.JPEG, *.JPG, *.GIF, *.PNG, *.TIFF, *.BMP, *.WMF)|*.JPEG; *.JPG; *.GIF; *.PNG; *.TIFF; *.BMP; *.WMF" &
                                         "|Alle Dateien(*.*)|*.*")
 
         ofdBrowse.InitialDirectory = OpenFolder
         ofdBrowse.Filter = strFilter
         ofdBrowse.Title() = "Bilddatei wählen..."
 
-        ' Only these exact upper-case extensions select the image filter; anything else, "JPG"
-        ' included, opens on "Alle Dateien".
-        If ImageFileExtension = "JPEG" Or ImageFileExtension = "GIF" Or ImageFileExtension = "PNG" Or ImageFileExtension = "TIFF" Or ImageFileExtension = "BMP" Or ImageFileExtension = "WMF" Then
+        ' Only these exact upper-case extensions select the image filter; anything else opens on
+        ' "Alle Dateien".
+        If ImageFileExtension = "JPEG" Or ImageFileExtension = "JPG" Or ImageFileExtension = "GIF" Or ImageFileExtension = "PNG" Or ImageFileExtension = "TIFF" Or ImageFileExtension = "BMP" Or ImageFileExtension = "WMF" Then
             ofdBrowse.FilterIndex = 1
         Else
             ofdBrowse.FilterIndex = 2

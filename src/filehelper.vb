@@ -79,7 +79,7 @@ Public Class FileHelper
 
         Catch ex As Exception
             Debug.Print(ex.Message)
-
+            Throw
         End Try
     End Sub
 
@@ -133,14 +133,16 @@ Public Class FileHelper
         Dim Pos As Integer = 0
         Dim Cur As Integer
         Dim Perc As Integer
+        Dim FS_R As System.IO.FileStream = Nothing
+        Dim FS_W As System.IO.FileStream = Nothing
         Try
             Cur = 0
             Perc = 0
             pgb.Minimum = Perc
             pgb.Maximum = 100
             If System.IO.File.Exists(FILE_NAME_D) Then System.IO.File.Delete(FILE_NAME_D)
-            Dim FS_R As New System.IO.FileStream(FILE_NAME, IO.FileMode.Open, IO.FileAccess.Read)
-            Dim FS_W As New System.IO.FileStream(FILE_NAME_D, IO.FileMode.CreateNew)
+            FS_R = New System.IO.FileStream(FILE_NAME, IO.FileMode.Open, IO.FileAccess.Read)
+            FS_W = New System.IO.FileStream(FILE_NAME_D, IO.FileMode.CreateNew)
             Dim BR As New System.IO.BinaryReader(FS_R)
             Dim BW As New System.IO.BinaryWriter(FS_W)
             ' VB gives this array 1025 bytes, since 1024 is the upper bound. Example: for a
@@ -167,6 +169,10 @@ Public Class FileHelper
         Catch ex As Exception
             FileCopyStream = False
             Throw ex
+        Finally
+            ' Releases both files after a failed copy too.
+            If FS_R IsNot Nothing Then FS_R.Close()
+            If FS_W IsNot Nothing Then FS_W.Close()
         End Try
     End Function
 

@@ -78,8 +78,8 @@ Public Class frm_NetworkDrives
             '... Retrieve current entry 
             mdl_Selfmade.SucheKeyInSYSDirect("General", "UseGenericPassword", mdl_Selfmade.SuchKeyValue, mdl_Selfmade.INIfile)
             ' SuchKeyValue(1) holds the value; btnExit_Click writes these keys as "True"/"False"
-            ' with CStr, which CBool reads back.
-            mnuUseGenPassword.Checked = CBool(SuchKeyValue(1))
+            ' with CStr, which CBool reads back. A missing or empty key is off.
+            mnuUseGenPassword.Checked = SuchKeyValue(1) <> "" AndAlso CBool(SuchKeyValue(1))
 
             mdl_Selfmade.SucheKeyInSYSDirect("General", "GenericPassword", mdl_Selfmade.SuchKeyValue, mdl_Selfmade.INIfile)
             ' Stored encrypted by btnExit_Click.
@@ -88,7 +88,7 @@ Public Class frm_NetworkDrives
             btnGenPasswdShow.Enabled = mnuUseGenPassword.Checked
 
             mdl_Selfmade.SucheKeyInSYSDirect("General", "AutosizeColumns", mdl_Selfmade.SuchKeyValue, mdl_Selfmade.INIfile)
-            mnuAutoSizeColumns.Checked = CBool(SuchKeyValue(1))
+            mnuAutoSizeColumns.Checked = SuchKeyValue(1) <> "" AndAlso CBool(SuchKeyValue(1))
 
             '... Make password invisible ....
             txtPassword.PasswordChar = "*"
@@ -385,8 +385,9 @@ Public Class frm_NetworkDrives
             Dim myAllDrives() As System.IO.DriveInfo = System.IO.DriveInfo.GetDrives()
             For idx As Integer = 0 To UBound(myAllDrives)
                 ' DriveInfo names look like "X:\", so an entry "x:", upper-cased to "X:", matches
-                ' a drive letter that is already mounted.
-                If InStr(myAllDrives(idx).ToString, txtDrive.Text.Trim.ToUpper) > 0 Then
+                ' a drive letter that is already mounted; a stored record's own drive, mounted by
+                ' its mapping, is not in use by another.
+                If InStr(myAllDrives(idx).ToString, txtDrive.Text.Trim.ToUpper) > 0 AndAlso (btnAdd.Enabled = False OrElse StrComp(txtDrive.Text.Trim, dtgRecords.SelectedRows(0).Cells("Map Drive").Value, CompareMethod.Text) <> 0) Then
                     MessageBox.Show("The entered Map Drive is already in use.", "Invalid Input", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     txtDrive.Focus()
                     Exit Sub
@@ -677,8 +678,8 @@ Public Class frm_NetworkDrives
         Dim tmpValLen As String = Strings.Left(tmpValNew, InStr(tmpValNew, ChrW(34)) - 1)
         '... skip old attribute value
         tmpValNew = Strings.Mid(tmpValNew, tmpValLen.Length + 1)
-        '... Add old end with new value replaced portion
-        LicString = tmpValAlt & NewValue & tmpValNew
+        '... Add old end with new value replaced portion, escaped for the XML text
+        LicString = tmpValAlt & Security.SecurityElement.Escape(NewValue) & tmpValNew
         Return LicString
     End Function
 
@@ -695,7 +696,7 @@ Public Class frm_NetworkDrives
                         ' Writes doc, the document currently in memory, after its node was
                         ' removed.
                         doc.Save(xmlFile)
-                        dtgRecords.Rows.Remove(dtgRecords.CurrentRow)
+                        dtgRecords.Rows.Remove(dtgRecords.SelectedRows(0))
                         FA_DoEvents()
                         ' Reselecting row 0 refills the boxes; with no rows left they are cleared
                         ' and the form leaves add mode.
@@ -822,16 +823,13 @@ Public Class frm_NetworkDrives
     '=======================================================================================
     Private Sub btnNetDisConnect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNetDisConnect.Click
         Try
-            ' Get a list of all logical drives
-            Dim logical_drives As String() = System.Environment.GetLogicalDrives()
-
-            For Each drive As String In logical_drives
+            ' Goes over the drives of the grid's records
+            For Each row As DataGridViewRow In dtgRecords.Rows
                 ' disconnect network drive
-                drive = Replace(drive, IO.Path.DirectorySeparatorChar, "")
-                ' Goes over every logical drive, not only those in the grid. Flags 0 leaves any
-                ' persistent entry in the user profile, and force 1 disconnects even with open
-                ' files; local drives just fail, and the return value is not checked.
-                WNetCancelConnection2(drive, 0, 1)
+                ' Flags 0 leaves any persistent entry in the user profile, and the record's Force
+                ' disconnects even with open files; a drive not connected just fails, and the
+                ' return value is not checked.
+                WNetCancelConnection2(row.Cells("Map Drive").Value, 0, If(CBool(row.Cells("Force").Value), 1, 0))
             Next
 
             zUpdateStatus("Drive disconnections successful")

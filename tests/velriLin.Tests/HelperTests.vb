@@ -32,6 +32,15 @@ Public Class HelperTests
         Answering(DialogResult.OK, Sub() chosen = picker.GetImageFileName("", extension), Choose("picked.png", "Open"))
         Assert.Equal(Path.Combine(Home, "picked.png"), chosen)
         Assert.Equal("PNG", extension)
+        ' The image filter shows photos of the three-letter JPEG extension.
+        File.WriteAllText(Path.Combine(Home, "photo.JPG"), "")
+        Dim listed As IEnumerable(Of String) = Nothing
+        Answering(DialogResult.OK, Sub() picker.GetImageFileName("", extension),
+                  Sub(d)
+                      listed = AllControls(d).OfType(Of ListView).First().Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToList()
+                      Press(d, "Cancel")
+                  End Sub)
+        Assert.Contains("photo.JPG", listed)
         Answering(DialogResult.OK, Sub() chosen = picker.PutFileName(), Choose("notes.txt", "Save"))
         Assert.Equal(Path.Combine(Home, "notes.txt"), chosen)
         ' Cancelled, the Word picker gives no name and no extension.
@@ -46,6 +55,7 @@ Public Class HelperTests
         Assert.Equal({"src/a/b.txt", "src/a/c/d.txt", "src/e.txt"}, velriLin.FileHelper.GetFilesRecursive(src).Select(Function(f) File.ReadAllText(f)).OrderBy(Function(f) f))
         velriLin.FileHelper.CopyFileAndFolder(src, Path.Combine(Root, "dst"), Path.Combine(src, "a", "c", "d.txt"))
         Assert.Equal("src/a/c/d.txt", File.ReadAllText(Path.Combine(Root, "dst", "a", "c", "d.txt")))
+        Assert.Throws(Of FileNotFoundException)(Sub() velriLin.FileHelper.CopyFileAndFolder(src, Path.Combine(Root, "dst"), Path.Combine(src, "none.txt")))
     End Sub
 
     <Fact>

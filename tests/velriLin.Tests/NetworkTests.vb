@@ -80,14 +80,12 @@ Public Class NetworkTests
     End Sub
 
     <Fact>
-    Public Sub DisconnectAllCancelsTheConnectionOfEachLogicalDrive()
-        Dim frm = StartForm()
-        ' Here the logical drives are mount points such as "/proc", which the form passes as "proc".
-        Dim drive = Environment.GetLogicalDrives().Last().Replace("/", "")
-        File.WriteAllLines(velriLin.mpr.ConnectionFile, {drive & "|\\server\share|u|0", "X:|\\server\share|u|0"})
+    Public Sub DisconnectAllCancelsTheConnectionsOfTheGridsDrives()
+        Dim frm = StartForm("X:", "Y:")
+        File.WriteAllLines(velriLin.mpr.ConnectionFile, {"X:|\\server\share1|u|0", "W:|\\other\share|u|0", "Y:|\\server\share2|u|0"})
         Click(frm, "btnNetDisConnect")
         Assert.Equal("Drive disconnections successful", Status(frm))
-        Assert.Equal({"X:|\\server\share|u|0"}, Connections())
+        Assert.Equal({"W:|\\other\share|u|0"}, Connections())
         Done(frm)
     End Sub
 

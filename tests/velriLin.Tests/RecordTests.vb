@@ -40,6 +40,7 @@ Public Class RecordTests
         Assert.Empty(Answering(DialogResult.OK, Sub() Click(frm, "btnSave")))
         Assert.Equal("Save share successful", Status(frm))
         Assert.Equal(1, Grid(frm).RowCount)
+        Assert.Equal(("1", "Office"), (GetText(frm, "txtID"), GetText(frm, "txtDescription")))
         Assert.Equal("Office", StoredAttribute(1, "Description"))
         Assert.Equal("True", StoredAttribute(1, "Persistant"))
         Assert.Equal("secret", velriLin.cls_Encypt.DecryptText(StoredAttribute(1, "Password")))
@@ -75,7 +76,7 @@ Public Class RecordTests
     Public Sub SavingAStoredRecordUpdatesItInPlace()
         Dim frm = StartForm("X:", "Y:")
         Grid(frm).CurrentCell = Grid(frm).Rows(1).Cells(0)
-        FillBoxes(frm, "Changed", "bob", "newpw", "Z:", "\\other\share")
+        FillBoxes(frm, "Changed & ""new"" <b>", "bob", "newpw", "Z:", "\\other\share")
         Find(Of CheckBox)(frm, "conSaveCred").Checked = True
         Click(frm, "btnSave")
         Assert.Equal("Save share successful", Status(frm))
@@ -84,25 +85,34 @@ Public Class RecordTests
         doc.Load(XmlFile)
         Assert.Equal(2, doc.SelectNodes("/MapDrives/MapDrive").Count)
         For Each name In {"@Description", "MapDriveAttrib/@Description"}
-            Assert.Equal("Changed", doc.SelectSingleNode("/MapDrives/MapDrive[@ID='2']/" & name).Value)
+            Assert.Equal("Changed & ""new"" <b>", doc.SelectSingleNode("/MapDrives/MapDrive[@ID='2']/" & name).Value)
         Next
         Assert.Equal("Z:", StoredAttribute(2, "MapDrive"))
         Assert.Equal("True", StoredAttribute(2, "SaveCred"))
         Assert.Equal("newpw", velriLin.cls_Encypt.DecryptText(StoredAttribute(2, "Password")))
         Assert.Equal("Share 1", StoredAttribute(1, "Description"))
+        ' The record's own drive, mapped and so mounted, is not refused as in use: "/" is mounted here.
+        Grid(frm).Rows(1).Cells("Map Drive").Value = "/"
+        Grid(frm).CurrentCell = Grid(frm).Rows(1).Cells(0)
+        Assert.Equal({"Please enter a valid Map Drive"}, Answering(DialogResult.OK, Sub() Click(frm, "btnSave")))
         Done(frm)
     End Sub
 
     <Fact>
     Public Sub DeleteRemovesTheRecordAfterConfirmation()
-        Dim frm = StartForm("X:", "Y:")
+        Dim frm = StartForm("X:", "Y:", "Z:")
         Grid(frm).CurrentCell = Grid(frm).Rows(0).Cells(0)
         Assert.Single(Answering(DialogResult.No, Sub() Click(frm, "btnDelete")))
-        Assert.Equal(2, Grid(frm).RowCount)
+        Assert.Equal(3, Grid(frm).RowCount)
         Assert.Single(Answering(DialogResult.Yes, Sub() Click(frm, "btnDelete")))
-        Assert.Equal(1, Grid(frm).RowCount)
+        Assert.Equal(2, Grid(frm).RowCount)
         Assert.Null(StoredAttribute(1, "ID"))
         Assert.Equal("2", GetText(frm, "txtID"))
+        ' A row selected in code, as Connect all leaves it, goes from the grid and the file alike.
+        Grid(frm).Rows(1).Selected = True
+        Answering(DialogResult.Yes, Sub() Click(frm, "btnDelete"))
+        Assert.Null(StoredAttribute(3, "ID"))
+        Assert.Equal({"2"}, Grid(frm).Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("ID").Value)))
         Done(frm)
     End Sub
 

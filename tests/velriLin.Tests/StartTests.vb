@@ -25,6 +25,12 @@ Public Class StartTests
         Assert.True(Find(Of TextBox)(frm, "txtGenPassword").Enabled)
         Assert.Equal("gen", GetText(frm, "txtGenPassword"))
         Done(frm)
+        ' Settings missing from the INI file are off, and the list is still shown.
+        frm = StartFormWith("[General]" & vbLf, "X:")
+        Assert.False(Menu(frm, "Options", "Use generic Password").Checked)
+        Assert.Equal(1, Grid(frm).RowCount)
+        Assert.Matches("Version", frm.Text)
+        Done(frm)
     End Sub
 
     Private Shared Function XDocumentRoot() As String
