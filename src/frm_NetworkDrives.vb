@@ -24,7 +24,7 @@ Public Class frm_NetworkDrives
     '=======================================================================================
     '= Program starts here
     '=======================================================================================
-    Private Sub frmTest_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub frm_NetworkDrives_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         Try
             '... Initiate PATH global variables with SOURCE or BIN path 
             mdl_NetworkDrives.DevEnviron = mdl_NetworkDrives.IsInIDE()
@@ -179,7 +179,7 @@ Public Class frm_NetworkDrives
     End Sub
 
     Private Sub btnExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExit.Click
-        ' Key names and value formats must match those read in frmTest_Load.
+        ' Key names and value formats must match those read in frm_NetworkDrives_Load.
         PutKeyInSYSDirect("General", "UseGenericPassword", CStr(mnuUseGenPassword.Checked), INIfile)
         PutKeyInSYSDirect("General", "GenericPassword", cls_Encypt.EncryptText(txtGenPassword.Text), INIfile)
         PutKeyInSYSDirect("General", "AutosizeColumns", CStr(mnuAutoSizeColumns.Checked), INIfile)
@@ -491,14 +491,14 @@ Public Class frm_NetworkDrives
 
     Private Sub LoadMappingData()
         Dim cNodeList As XmlNodeList
-        Dim arrXpath As String
+        Dim strXpath As String
 
         '... Check whether weird characters (like &) occured
         If CheckXML(doc, xmlFile) Then
             '... Display all XML data in a datagrid
             Try
-                arrXpath = "/MapDrives/MapDrive"
-                cNodeList = doc.SelectNodes(arrXpath)
+                strXpath = "/MapDrives/MapDrive"
+                cNodeList = doc.SelectNodes(strXpath)
                 Dim arrID(0) As String
                 Dim arrDescription(0) As String
                 Dim arrUsername(0) As String
@@ -657,30 +657,30 @@ Public Class frm_NetworkDrives
     End Sub
 
     ''' <summary>
-    ''' Replaces the value of the first match of Attrib in LicString, so Attrib must occur and its
-    ''' value must sit in double quotes. Example: LicString `&lt;MapDrive ID="3" Force="False"
+    ''' Replaces the value of the first match of Attrib in XmlString, so Attrib must occur and its
+    ''' value must sit in double quotes. Example: XmlString `&lt;MapDrive ID="3" Force="False"
     ''' /&gt;` and Attrib "Force" search for "Force=", found at 18. The left part keeps the first 24
     ''' characters, up to and including the opening quote. The rest `False" /&gt;` drops its 5
     ''' characters before the next quote, so NewValue "True" gives `&lt;MapDrive ID="3" Force="True"
     ''' /&gt;`.
     ''' </summary>
-    Public Function ChangeXMLAttribValue(ByVal LicString As String, ByVal Attrib As String, ByVal NewValue As String) As String
-        Dim tmpValAlt As String
-        Dim tmpValNew As String
+    Public Function ChangeXMLAttribValue(ByVal XmlString As String, ByVal Attrib As String, ByVal NewValue As String) As String
+        Dim tmpValLeft As String
+        Dim tmpValRest As String
 
         ' The "=" keeps the search on an attribute name; InStr finds only the earliest occurrence.
         Attrib = Attrib & "="
         '... Get value portion before attribute value
-        tmpValAlt = Strings.Left(LicString, InStr(LicString, Attrib) + Len(Attrib))
+        tmpValLeft = Strings.Left(XmlString, InStr(XmlString, Attrib) + Len(Attrib))
         '... Reduce original XML portion 
-        tmpValNew = Strings.Mid(LicString, InStr(LicString, Attrib) + Len(Attrib) + 1)
-        '... get length of attribute value until next quote  
-        Dim tmpValLen As String = Strings.Left(tmpValNew, InStr(tmpValNew, ChrW(34)) - 1)
+        tmpValRest = Strings.Mid(XmlString, InStr(XmlString, Attrib) + Len(Attrib) + 1)
+        '... get old attribute value until next quote
+        Dim tmpValOld As String = Strings.Left(tmpValRest, InStr(tmpValRest, ChrW(34)) - 1)
         '... skip old attribute value
-        tmpValNew = Strings.Mid(tmpValNew, tmpValLen.Length + 1)
+        tmpValRest = Strings.Mid(tmpValRest, tmpValOld.Length + 1)
         '... Add old end with new value replaced portion, escaped for the XML text
-        LicString = tmpValAlt & Security.SecurityElement.Escape(NewValue) & tmpValNew
-        Return LicString
+        XmlString = tmpValLeft & Security.SecurityElement.Escape(NewValue) & tmpValRest
+        Return XmlString
     End Function
 
     Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelete.Click
@@ -870,8 +870,8 @@ Public Class frm_NetworkDrives
 
     Private Sub btnPaypal_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPaypal.Click
         ' shows a browser with the paypal page 
-        Dim urle As String = "https://www.paypal.com/cgi-bin/webscr?cmd=_s-xclick&hosted_button_id=YOUR_BUTTON_ID"
-        Process.Start("IExplore.exe", urle)
+        Dim url As String = "https://www.paypal.com/cgi-bin/webscr?cmd=_s-xclick&hosted_button_id=YOUR_BUTTON_ID"
+        Process.Start("IExplore.exe", url)
     End Sub
 
     Private Sub btnCloseDonation_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCloseDonation.Click
