@@ -54,18 +54,14 @@ Public Class FileHelper
     ''' </summary>
     Shared Sub CopyFileAndFolder(ByVal sourcePath As String, ByVal destPath As String, ByVal fullFName As String)
         Try
-            Dim toPath As String = ""
-            Dim fromPath As String
             Dim strPath As String
             Dim strFileName As String
             strPath = Left(fullFName, InStrRev(fullFName, Path.DirectorySeparatorChar) - 1)
             strFileName = Mid(fullFName, strPath.Length + 2)
             destPath += Mid(strPath, sourcePath.Length + 1)
-            fromPath = strFileName
-            toPath = destPath
             If Not Directory.Exists(destPath) Then Directory.CreateDirectory(destPath)
-            Dim fromName As String = System.IO.Path.Combine(strPath, System.IO.Path.GetFileName(fromPath))
-            Dim toName As String = Path.Combine(toPath, Path.GetFileName(fromPath))
+            Dim fromName As String = System.IO.Path.Combine(strPath, System.IO.Path.GetFileName(strFileName))
+            Dim toName As String = Path.Combine(destPath, Path.GetFileName(strFileName))
 
             ' An existing target is overwritten.
             File.Copy(fromName, toName, True)

@@ -679,8 +679,7 @@ Public Class frm_NetworkDrives
         '... skip old attribute value
         tmpValRest = Strings.Mid(tmpValRest, tmpValOld.Length + 1)
         '... Add old end with new value replaced portion, escaped for the XML text
-        XmlString = tmpValLeft & Security.SecurityElement.Escape(NewValue) & tmpValRest
-        Return XmlString
+        Return tmpValLeft & Security.SecurityElement.Escape(NewValue) & tmpValRest
     End Function
 
     Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelete.Click
@@ -704,7 +703,6 @@ Public Class frm_NetworkDrives
                             dtgRecords.Rows(0).Selected = True
                             GetExistingDataFromGrid()
                         Else
-                            txtID.Text = ""
                             txtID.Text = ""
                             txtDescription.Text = ""
                             txtUsername.Text = ""
