@@ -675,7 +675,7 @@ Public Class frm_NetworkDrives
         '... Reduce original XML portion 
         tmpValRest = Strings.Mid(XmlString, InStr(XmlString, Attrib) + Len(Attrib) + 1)
         '... get old attribute value until next quote
-        Dim tmpValOld As String = Strings.Left(tmpValRest, InStr(tmpValRest, ChrW(34)) - 1)
+        Dim tmpValOld As String = Strings.Left(tmpValRest, InStr(tmpValRest, ControlChars.Quote) - 1)
         '... skip old attribute value
         tmpValRest = Strings.Mid(tmpValRest, tmpValOld.Length + 1)
         '... Add old end with new value replaced portion, escaped for the XML text

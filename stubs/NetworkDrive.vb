@@ -55,9 +55,9 @@ Namespace aejw.Network
         Private Sub zCheck(ByVal Code As Integer)
             If Code = 0 Then Exit Sub
             Select Case Code
-                Case 67 : Throw New Win32Exception(Code, "The network name cannot be found.")
-                Case 85 : Throw New Win32Exception(Code, "The local device name is already in use.")
-                Case 2250 : Throw New Win32Exception(Code, "This network connection does not exist.")
+                Case ERROR_BAD_NET_NAME : Throw New Win32Exception(Code, "The network name cannot be found.")
+                Case ERROR_ALREADY_ASSIGNED : Throw New Win32Exception(Code, "The local device name is already in use.")
+                Case ERROR_NOT_CONNECTED : Throw New Win32Exception(Code, "This network connection does not exist.")
                 Case Else : Throw New Win32Exception(Code, "Network error " & Code & ".")
             End Select
         End Sub

@@ -12,9 +12,9 @@ End Structure
 
 Module mpr
     Public ReadOnly ConnectionFile As String = Path.Combine(Path.GetTempPath(), "velriLin.connections.txt")
-    Private Const ERROR_BAD_NET_NAME As Integer = 67
-    Private Const ERROR_ALREADY_ASSIGNED As Integer = 85
-    Private Const ERROR_NOT_CONNECTED As Integer = 2250
+    Public Const ERROR_BAD_NET_NAME As Integer = 67
+    Public Const ERROR_ALREADY_ASSIGNED As Integer = 85
+    Public Const ERROR_NOT_CONNECTED As Integer = 2250
 
     Public Function WNetAddConnection2(ByRef lpNetResource As NETRESOURCE, ByVal lpPassword As String, ByVal lpUserName As String, ByVal dwFlags As Integer) As Integer
         If Not lpNetResource.lpRemoteName Like "\\?*\?*" Then Return ERROR_BAD_NET_NAME
